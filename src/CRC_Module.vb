@@ -3,6 +3,8 @@ Module CRC_Module
     Public m_ReadDataByte As Byte()
     Public m_DataInt16 As UInt16
     Public m_DataSingle As Single
+    Public Const Read_value As Byte = &H3      '读功能码
+    Public Const Write_Value As Byte = &H6     '写功能码
 
     Public Const def_TemptureType_C As Integer = 0
     Public Const def_TemptureType_F As Integer = 1

@@ -253,6 +253,8 @@ Partial Public Class Main
             ' least about 5 s. DoEvents keeps the window live, so other click handlers and timer
             ' ticks can run inside this wait.
             For i = 0 To m_TimeOutValue
+                ' Mono never raises DataReceived, so bytes waiting also end the wait.
+                If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then m_ReceiveStatus = True
                 If m_ReceiveStatus Then
                     Exit For
                 Else
