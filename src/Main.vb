@@ -26,7 +26,7 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Row = type index from CombType; column 0 = lowest and column 1 = highest allowed range, in
-    ''' the units ToTempture_C produces.
+    ''' ℃, the unit that ToTempture_C takes.
     ''' </summary>
     Private TrangMax(10, 1) As Single
 
@@ -171,8 +171,10 @@ Partial Public Class Main
         Try
             If SerialPort1.IsOpen Then
 
-                ' Polling is stopped before closing so no tick writes to a closed port.
+                ' Polling and monitoring are stopped before closing, so no tick writes to a closed
+                ' port or starts the timer again.
                 Timer1.Stop()
+                BtnStop_Click(Nothing, Nothing)
                 SerialPort1.Close()
                 If Not SerialPort1.IsOpen Then
                     CombCOM.Enabled = True
@@ -248,20 +250,20 @@ Partial Public Class Main
     Public Function ReceivingSerialData() As Byte()  '从数据缓冲区接收数据
         Dim Bytes() As Byte = {0}
         Try
-            Dim i As Integer
-            ' This polls m_TimeOutValue + 1 times with a 1 ms sleep each, so the wait lasts at
-            ' least about 5 s. DoEvents keeps the window live, so other click handlers and timer
+            ' This polls with a 1 ms sleep until m_TimeOutValue ms (5 s) have passed, whatever the
+            ' timer resolution. DoEvents keeps the window live, so other click handlers and timer
             ' ticks can run inside this wait.
-            For i = 0 To m_TimeOutValue
+            Dim waited As Stopwatch = Stopwatch.StartNew()
+            Do While waited.ElapsedMilliseconds <= m_TimeOutValue
                 ' Mono never raises DataReceived, so bytes waiting also end the wait.
                 If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then m_ReceiveStatus = True
                 If m_ReceiveStatus Then
-                    Exit For
+                    Exit Do
                 Else
                     System.Threading.Thread.Sleep(1)
                     Application.DoEvents()
                 End If
-            Next i
+            Loop
             If Not m_ReceiveStatus Then
                 LabStatus.Text = "数据接收超时！"
                 Return Nothing
@@ -274,6 +276,8 @@ Partial Public Class Main
                 ReDim Bytes(bytenum - 1)
                 Dim Num As Integer = 0
                 Do While (SerialPort1.BytesToRead > 0)
+                    ' Bytes that arrive after the count was taken make the array grow.
+                    If Num = Bytes.Length Then ReDim Preserve Bytes(Num)
                     Bytes(Num) = CByte(SerialPort1.ReadByte)
                     Num += 1
                 Loop
@@ -422,6 +426,10 @@ Partial Public Class Main
         CRC_Module.SetCommandByte(Cmd_RTDtype, sendBuf, 2)
         ' The list order must equal the device type code and the TrangMax row, 0 to 10.
         iValue = CombType.SelectedIndex '只写一个字节
+        If iValue < 0 Then
+            MsgBox("请选择分度号！")
+            Exit Sub
+        End If
         sendBuf(4) = CByte(iValue) : sendBuf(5) = 0
 
         send(sendBuf)
@@ -439,8 +447,9 @@ Partial Public Class Main
         End If
 
         '设置量程
-        sRangeLow = CRC_Module.ToTempture_C(CSng(Val(TxtRangeLow.Text)), CombUnit.SelectedIndex)
-        sRangeHigh = CRC_Module.ToTempture_C(CSng(Val(TxtRangeHigh.Text)), CombUnit.SelectedIndex)
+        ' The boxes hold the chosen unit; the device and TrangMax take Celsius.
+        sRangeLow = CRC_Module.ToTempture_Other(CSng(Val(TxtRangeLow.Text)), CombUnit.SelectedIndex)
+        sRangeHigh = CRC_Module.ToTempture_Other(CSng(Val(TxtRangeHigh.Text)), CombUnit.SelectedIndex)
 
         ' When the range equals the table limits for this type, no range frame is sent.
         If (sRangeLow = TrangMax(iValue, 0)) And (sRangeHigh = TrangMax(iValue, 1)) Then
@@ -514,13 +523,14 @@ Partial Public Class Main
         LabTempUnit0.Text = mUint
         LabTempUnit1.Text = mUint
 
+        ' The text is in the old unit: through Celsius into the new one.
         sTemp = CSng(Val(TxtRangeLow.Text))
+        sTemp = CRC_Module.ToTempture_Other(sTemp, m_UnitType_old)
         sTemp = CRC_Module.ToTempture_C(sTemp, UnitType)
-        sTemp = CRC_Module.ToTempture_Other(sTemp, UnitType)
         TxtRangeLow.Text = sTemp.ToString("f1")
         sTemp = CSng(Val(TxtRangeHigh.Text))
+        sTemp = CRC_Module.ToTempture_Other(sTemp, m_UnitType_old)
         sTemp = CRC_Module.ToTempture_C(sTemp, UnitType)
-        sTemp = CRC_Module.ToTempture_Other(sTemp, UnitType)
         TxtRangeHigh.Text = sTemp.ToString("f1")
         m_UnitType_old = UnitType
 
@@ -529,10 +539,11 @@ Partial Public Class Main
     Private Sub CombType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CombType.SelectedIndexChanged
         Dim sTemp As Single
         m_RTDtype = CombType.SelectedIndex
-        ' Choosing a type replaces both range boxes with that type's table limits.
-        sTemp = TrangMax(m_RTDtype, 0)
+        ' Choosing a type replaces both range boxes with that type's table limits, in the chosen
+        ' unit.
+        sTemp = CRC_Module.ToTempture_C(TrangMax(m_RTDtype, 0), CombUnit.SelectedIndex)
         TxtRangeLow.Text = sTemp.ToString("f1")
-        sTemp = TrangMax(m_RTDtype, 1)
+        sTemp = CRC_Module.ToTempture_C(TrangMax(m_RTDtype, 1), CombUnit.SelectedIndex)
         TxtRangeHigh.Text = sTemp.ToString("f1")
     End Sub
 
@@ -712,6 +723,7 @@ Partial Public Class Main
 
         If Bytes Is Nothing Then
             MsgBox("设置热电偶零点数据失败！")
+            Exit Sub
         End If
 
 
@@ -800,7 +812,7 @@ Partial Public Class Main
 
         If Bytes Is Nothing Then
             MsgBox("设置热电偶零点数据失败！")
-
+            Exit Sub
         End If
 
         Call BtnReadV_Click(Nothing, Nothing)
@@ -1048,6 +1060,7 @@ Partial Public Class Main
         Bytes = GetReceiveData(8)
         If Bytes Is Nothing Then
             MsgBox("环境补偿温度校正失败！")
+            Exit Sub
         End If
 
         LabStatus.Text = "校准成功！"
@@ -1277,6 +1290,7 @@ Partial Public Class Main
         mSendValue = GetReceiveData(8)
         If mSendValue Is Nothing Then
             MsgBox("输出测试电流设置失败！")
+            Exit Sub
         End If
         LabStatus.Text = "测试电流输出成功！"
     End Sub
@@ -1291,12 +1305,13 @@ Partial Public Class Main
             Exit Sub
         End If
 
-        Timer1.Enabled = True
         If m_RTDtype < 0 Then
             ' If this read fails, m_RTDtype stays -1 and the display below falls into the
             ' resistance branch.
             BtnReadTypeInfo_Click(Nothing, Nothing)
         End If
+        ' The timer starts after the type read, so no tick sends a frame inside its wait.
+        Timer1.Enabled = True
 
         m_IsMonitor = True
         Timer1.Start()

@@ -40,10 +40,32 @@ Public Class WindowTests
         Assert.Equal(4, App.CombType.SelectedIndex)
         Assert.Equal("-50.0", App.TxtRangeLow.Text)
         Assert.Equal("500.0", App.TxtRangeHigh.Text)
+
+        ' In ℉ the boxes, the table limits, the download and the read-back all take ℉.
+        Dim ranges As New List(Of String)
+        Dim boxes = Sub() ranges.Add(App.TxtRangeLow.Text & " " & App.TxtRangeHigh.Text)
+        Assert.Equal({"下载成功！"}, Act(Sub()
+                                         Try
+                                             App.CombUnit.SelectedIndex = 1 : boxes()
+                                             App.CombType.SelectedIndex = 10 : boxes()
+                                             App.TxtRangeLow.Text = "-58" : App.TxtRangeHigh.Text = "392"
+                                             App.BtnSetTypeInfo.PerformClick()
+                                             App.BtnReadTypeInfo.PerformClick() : boxes()
+                                         Finally
+                                             App.CombUnit.SelectedIndex = 0 : boxes()
+                                         End Try
+                                     End Sub))
+        Assert.Equal({"-58.0 932.0", "-328.0 752.0", "-58.0 392.0", "-50.0 200.0"}, ranges)
     End Sub
 
     <Fact>
     Public Sub DownloadSendsNoRangeThatIsBadOrTheTableLimits()
+        Assert.Equal({"请选择分度号！"}, Act(Sub()
+                                           Using fresh As New Main()
+                                               fresh.Show()
+                                               fresh.BtnSetTypeInfo.PerformClick()
+                                           End Using
+                                       End Sub))
         Connect()
         Dim rangeFrames = Function() Log().Count(Function(line) line.StartsWith("> 01-06-00-08"))
         Dim sent As Integer = rangeFrames()
@@ -174,6 +196,15 @@ Public Class WindowTests
         Act(Sub() App.BtnStop.PerformClick())
         Thread.Sleep(1000)
         Assert.True(App.BtnStart.Enabled)
+
+        ' Closing the port ends monitoring too.
+        Act(Sub() App.BtnStart.PerformClick())
+        Dim closed As Boolean = False
+        Do Until closed
+            Act(Sub() If App.Timer1.Enabled Then App.BtnCOM.PerformClick() : closed = True)
+        Loop
+        Thread.Sleep(1000)
+        Assert.True(App.BtnStart.Enabled AndAlso Not App.Timer1.Enabled)
     End Sub
 
     <Fact>
@@ -208,6 +239,7 @@ Public Class WindowTests
     <Fact>
     Public Sub AnUnansweredFrameTimesOut()
         Connect()
+        Dim waited As Stopwatch = Stopwatch.StartNew()
         Assert.Equal({"传感器类型读取失败！"}, Act(Sub()
                                                 App.MachAddr = 2
                                                 Try
@@ -217,5 +249,6 @@ Public Class WindowTests
                                                 End Try
                                             End Sub))
         Assert.Equal("数据接收超时！", App.LabStatus.Text)
+        Assert.InRange(waited.Elapsed.TotalSeconds, 5.0, 5.4) ' the 5 s timeout, not a count of sleeps
     End Sub
 End Class
