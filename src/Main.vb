@@ -1310,10 +1310,9 @@ Partial Public Class Main
             ' resistance branch.
             BtnReadTypeInfo_Click(Nothing, Nothing)
         End If
-        ' The timer starts after the type read, so no tick sends a frame inside its wait.
-        Timer1.Enabled = True
 
         m_IsMonitor = True
+        ' The timer starts after the type read, so no tick sends a frame inside its wait.
         Timer1.Start()
         ' Types 0 to 2 are resistance inputs and have no compensation temperature.
         If m_RTDtype <= 2 Then
