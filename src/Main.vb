@@ -473,7 +473,7 @@ Partial Public Class Main
         End If
         ReDim sendBuf(11)
         sendBuf(0) = MachAddr : sendBuf(1) = CRC_Module.Write_Value
-        CRC_Module.SetCommandByte(&H8, sendBuf, 2)
+        CRC_Module.SetCommandByte(Cmd_Trange, sendBuf, 2)
         '写入量程下限
         mBytes = BitConverter.GetBytes(sRangeLow)
         For i = 0 To 3
@@ -1080,8 +1080,8 @@ Partial Public Class Main
 
         sendBuf(0) = MachAddr : sendBuf(1) = CRC_Module.Write_Value
         CRC_Module.SetCommandByte(Cmd_CalibrationState, sendBuf, 2)
-        ' 5 is Cor_Out_Start. The next byte picks the point: &H00 for 4 mA, &HB0 for 20 mA.
-        sendBuf(4) = 5
+        ' The next byte picks the point: &H00 for 4 mA, &HB0 for 20 mA.
+        sendBuf(4) = Cor_Out_Start
         If sValue = 0 Then
             sendBuf(5) = &H0
         ElseIf sValue = 1 Then
@@ -1132,7 +1132,7 @@ Partial Public Class Main
         iValue = CombIout.SelectedIndex
         If iValue = 0 Then '下限
             iModeValue = Cmd_PWM_D4 : DispText = "4mA"
-            mOutput = 4.0F
+            mOutput = Iout_Down
             mByte = 0
         ElseIf iValue = 1 Then '上限
             iModeValue = Cmd_PWM_D20 : DispText = "20mA"
@@ -1208,8 +1208,7 @@ Partial Public Class Main
         ReDim sendBuf(5)
         sendBuf(0) = MachAddr : sendBuf(1) = CRC_Module.Write_Value
         CRC_Module.SetCommandByte(Cmd_CalibrationState, sendBuf, 2)
-        ' &H50 is Cor_Out_End.
-        sendBuf(4) = &H50
+        sendBuf(4) = Cor_Out_End
         sendBuf(5) = &H0
         send(sendBuf)
 
@@ -1243,7 +1242,7 @@ Partial Public Class Main
         If Rad3_9mA.Checked = True Then
             CurrentValue = 3.9F
         ElseIf Rad4mA.Checked = True Then
-            CurrentValue = 4.0F
+            CurrentValue = Iout_Down
         ElseIf Rad8mA.Checked = True Then
             CurrentValue = 8.0F
         ElseIf Rad12mA.Checked = True Then

@@ -10,8 +10,8 @@ Public Class ParamForm
         Dim scale As Single
 
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H500, temp, 2)       '对应的设置码
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_MainParam, temp, 2)       '对应的设置码
         temp(4) = 0
         temp(5) = 0
         Main.send(temp)
@@ -41,10 +41,10 @@ Public Class ParamForm
         Dim temp(5) As Byte     '无参功能码占6个字节
 
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H500, temp, 2)       '对应的设置码
-        ' This uses the same setting code, &H500, as the scale read. Only temp(4) differs, so this
-        ' byte selects which value comes back.
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_MainParam, temp, 2)       '对应的设置码
+        ' This uses the same setting code, Cmd_MainParam, as the scale read. Only temp(4) differs, so
+        ' this byte selects which value comes back.
         temp(4) = 1
         temp(5) = 0
         Main.send(temp)
@@ -72,8 +72,8 @@ Public Class ParamForm
         Dim scale As Single
 
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H501, temp, 2)       '对应的设置码
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_BcParam, temp, 2)       '对应的设置码
         temp(4) = 0
         temp(5) = 0
         Main.send(temp)
@@ -104,8 +104,8 @@ Public Class ParamForm
         Dim temp(5) As Byte     '无参功能码占6个字节
 
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H1, temp, 2)       '对应的设置码
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_PWM_D4, temp, 2)       '对应的设置码
         temp(4) = 1
         temp(5) = 0
         Main.send(temp)
@@ -132,8 +132,8 @@ Public Class ParamForm
         ' The buffer is reused here. If the D4 read fails, Exit Sub skips this read and TxtPWM_D20
         ' keeps its old text.
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H2, temp, 2)       '对应的设置码
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_PWM_D20, temp, 2)       '对应的设置码
         temp(4) = 1
         temp(5) = 0
         Main.send(temp)
@@ -160,8 +160,8 @@ Public Class ParamForm
         Dim temp(5) As Byte     '无参功能码占6个字节
 
         temp(0) = Main.MachAddr
-        temp(1) = &H3           '功能码
-        CRC_Module.SetCommandByte(&H3, temp, 2)       '对应的设置码
+        temp(1) = CRC_Module.Read_value     '功能码
+        CRC_Module.SetCommandByte(Main.Cmd_PWM_DX, temp, 2)       '对应的设置码
         temp(4) = 0
         temp(5) = 0
         Main.send(temp)
