@@ -164,7 +164,6 @@ Partial Public Class Main
     End Sub
 
     Public Sub SerialPortOpen() Handles BtnCOM.Click
-        Dim message As String
         If IsNothing(CombCOM.SelectedItem) Then
             Exit Sub
         End If
@@ -192,8 +191,7 @@ Partial Public Class Main
             End If
             LabStatus.Text = "准备就绪....."
         Catch ex As System.Exception
-            message = ex.Message
-            MessageBox.Show(message)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -302,10 +300,8 @@ Partial Public Class Main
     Public Function CheckInformation(ByVal sBuf() As Byte, ByVal rBuf() As Byte, ByVal Num As Integer, ByRef Infor() As Byte) As Boolean
         Dim Len1 As Integer = 4
         Dim Len2 As Integer = 2
-        Dim ivalue As Integer
         Dim i As Integer
         If sBuf Is Nothing Then Return False
-        ivalue = sBuf.Length
         If sBuf.Length < 8 Then Return False
         If rBuf Is Nothing Then Return False
         If (rBuf.Length < Num) Then Return False
